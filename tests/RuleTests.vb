@@ -1,11 +1,6 @@
 'Issue: rules: load, parse and rename them.
 Public Class RuleTests
 
-    Private Function TempFolder() As String
-        TempFolder = IO.Path.Combine(IO.Path.GetTempPath, IO.Path.GetRandomFileName)
-        IO.Directory.CreateDirectory(TempFolder)
-    End Function
-
     <Fact> Public Sub CSTFAParsesEveryKeyTheWindowWrites()
         Dim rule As fileAssociation = CSTFA("[A][Process!winword]report")
         Assert.Equal(New Object() {2, 2, "winword", "report"}, New Object() {rule.MatchSpace, rule.ProcessRunning, rule.ProcessName, rule.Name})

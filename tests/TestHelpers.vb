@@ -48,17 +48,21 @@ Module TestHelpers
         If Not failure Is Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
-    'Clicks the button of this text in the next modal dialog, and keeps the dialog's title.
-    Public Sub Answer(ByVal buttonText As String)
+    'Clicks these buttons, one in each of the next modal dialogs, and keeps the last dialog's title.
+    Public Sub Answer(ByVal ParamArray buttonTexts() As String)
+        Dim answered As Integer = 0
+        Dim previous As Form = Nothing
         Dim timer As New Timer
         timer.Interval = 200
         AddHandler timer.Tick, Sub()
                                    Dim dialog As Form
                                    For Each dialog In Application.OpenForms
-                                       If dialog.Modal Then
-                                           timer.Stop()
+                                       If dialog.Modal And Not dialog Is previous Then
+                                           previous = dialog
                                            LastDialog = dialog.Text
-                                           FindButton(dialog, buttonText).PerformClick()
+                                           answered += 1
+                                           If answered = buttonTexts.Length Then timer.Stop()
+                                           FindButton(dialog, buttonTexts(answered - 1)).PerformClick()
                                            Exit For
                                        End If
                                    Next
@@ -80,5 +84,10 @@ Module TestHelpers
     Public Sub Click(ByVal control As Control)
         control.GetType.GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(control, New Object() {EventArgs.Empty})
     End Sub
+
+    Public Function TempFolder() As String
+        TempFolder = IO.Path.Combine(IO.Path.GetTempPath, IO.Path.GetRandomFileName)
+        IO.Directory.CreateDirectory(TempFolder)
+    End Function
 
 End Module
