@@ -228,15 +228,16 @@ Module modDocWatcher
         If rule.ProcessRunning = 1 And Process.GetProcessesByName(rule.ProcessName).Length = 0 Then Exit Sub
         If rule.ProcessRunning = 2 And Process.GetProcessesByName(rule.ProcessName).Length > 0 Then Exit Sub
 
-        Dim destination As String = System.IO.Path.GetFullPath(ResolveDirectory(map.NewDirectory))
-        If destination.TrimEnd("/"c, "\"c) = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(file)) Then Exit Sub
-        Dim target As String = System.IO.Path.Combine(destination, fileName)
-        If System.IO.File.Exists(target) Then Exit Sub
         Try
-            System.IO.Directory.CreateDirectory(destination)
-            System.IO.File.Move(file, target)
+            Dim destination As String = System.IO.Path.GetFullPath(ResolveDirectory(map.NewDirectory))
+            Dim target As String = System.IO.Path.Combine(destination, fileName)
+            If destination.TrimEnd("/"c, "\"c) <> System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(file)) _
+            And Not System.IO.File.Exists(target) Then
+                System.IO.Directory.CreateDirectory(destination)
+                System.IO.File.Move(file, target)
+            End If
         Catch
-            'In use: tried again on the next scan.
+            'No usable destination, or the file is in use: tried again on the next scan.
         End Try
     End Sub
 

@@ -27,6 +27,8 @@ Public Class TidyTests
         MakeFile(Desktop, "notes.txt")
         MakeFile(Home, "other.txt")
         MakeFile(Home, ".hidden")
+        MakeFile(target & "/Other", "taken.txt")
+        MakeFile(Home, "taken.txt")
         MakeFile(IO.Path.Combine(Home, "sub"), "c.pdf")
         MakeFile(unwatched, "d.pdf")
         RunDocWatcher(Sub() TidyAllFolders(False))
@@ -37,18 +39,9 @@ Public Class TidyTests
         Assert.True(IO.File.Exists(Desktop & "/notes.txt"))
         Assert.True(IO.File.Exists(target & "/Other/other.txt"))
         Assert.True(IO.File.Exists(Home & "/.hidden"))
+        Assert.True(IO.File.Exists(Home & "/taken.txt"))
         Assert.True(IO.File.Exists(Home & "/sub/c.pdf"))
         Assert.True(IO.File.Exists(unwatched & "/d.pdf"))
-    End Sub
-
-    <Fact> Public Sub AFileOfTheSameNameAtTheDestinationStays()
-        Reset()
-        Dim target As String = TempFolder()
-        SaveSetting("DocWatcher", "FileAssociations\<Other>", "Desktop", target)
-        MakeFile(target, "same.txt")
-        MakeFile(Desktop, "same.txt")
-        RunDocWatcher(Sub() TidyAllFolders(False))
-        Assert.True(IO.File.Exists(Desktop & "/same.txt"))
     End Sub
 
     <Fact> Public Sub ProcessRulesMoveOnlyWhileTheProcessRunsOrDoesNot()
