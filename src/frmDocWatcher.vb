@@ -106,7 +106,7 @@ Public Class frmDocWatcher
             btnSwitch.Text = "Activate"
             lblStatus.Text = "DocWatcher is Disabled."
             ntfyDocWatcher.Text = "DocWatcher - Disabled"
-            ntfyDocWatcher.Icon = System.Drawing.Icon.FromHandle(OffIcon.GetHicon)
+            ntfyDocWatcher.Icon = OffTrayIcon
         Else
             'Enable
             docWatcherActive = True
@@ -116,7 +116,7 @@ Public Class frmDocWatcher
             btnSwitch.Text = "Deactivate"
             lblStatus.Text = "DocWatcher is Active."
             ntfyDocWatcher.Text = "DocWatcher - Active"
-            ntfyDocWatcher.Icon = System.Drawing.Icon.FromHandle(OnIcon.GetHicon)
+            ntfyDocWatcher.Icon = OnTrayIcon
             TidyAllFolders(True)
         End If
     End Sub
@@ -345,7 +345,7 @@ Public Class frmDocWatcher
             txtMoveTo.Text = ""
             txtMoveTo.Enabled = False
             btnSelectDirectory.Enabled = False
-        ElseIf lstDirectoriesToMonitor.GetItemChecked(lstDirectoriesToMonitor.SelectedIndex) Then
+        ElseIf IIf(e.Index = lstDirectoriesToMonitor.SelectedIndex, e.NewValue = CheckState.Checked, lstDirectoriesToMonitor.GetItemChecked(lstDirectoriesToMonitor.SelectedIndex)) Then
             Dim Directory As String = GetSetting("DocWatcher", "FileAssociations\" & lstAssociationsType.SelectedItem, lstDirectoriesToMonitor.SelectedItem, lstDirectoriesToMonitor.SelectedItem)
             txtMoveTo.Text = Directory
             txtMoveTo.Enabled = True
@@ -376,7 +376,7 @@ Public Class frmDocWatcher
     Private Sub btnSelectDirectory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectDirectory.Click
         fbdSelectNewDirectory.Description = "Please select the destination for " + lstAssociationsType.SelectedItem + " located in " + lstDirectoriesToMonitor.SelectedItem + "."
         fbdSelectNewDirectory.RootFolder = System.Environment.SpecialFolder.Desktop
-        fbdSelectNewDirectory.ShowDialog()
+        If fbdSelectNewDirectory.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         If Not fbdSelectNewDirectory.SelectedPath Is Nothing And Not fbdSelectNewDirectory.SelectedPath = "" Then
             txtMoveTo.Text = fbdSelectNewDirectory.SelectedPath
@@ -430,7 +430,7 @@ Public Class frmDocWatcher
     Private Sub btnAddDirectory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddDirectory.Click
         fbdSelectNewDirectory.Description = "Select the directory you wish to add to the list."
         fbdSelectNewDirectory.RootFolder = System.Environment.SpecialFolder.Desktop
-        fbdSelectNewDirectory.ShowDialog()
+        If fbdSelectNewDirectory.ShowDialog() <> DialogResult.OK Then Exit Sub
         If Not fbdSelectNewDirectory.SelectedPath Is Nothing And Not fbdSelectNewDirectory.SelectedPath = "" Then
             SaveSetting("DocWatcher", "Directories", fbdSelectNewDirectory.SelectedPath, "")
             lstDirectoriesToMonitor.Items.Clear()
@@ -468,9 +468,9 @@ Public Class frmDocWatcher
     Private Sub lblUpdateCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblUpdateCheck.Click
         If UpdateAvailable And Not ManualUpdate Then
 
-            If System.IO.File.Exists("docwatcher_setup.exe") Then
+            If System.IO.File.Exists(UpdateInstaller) Then
 
-                Diagnostics.Process.Start("docwatcher_setup.exe")
+                Diagnostics.Process.Start(UpdateInstaller)
 
                 'Close DocWatcher
                 ntfyDocWatcher.Visible = False
@@ -479,7 +479,7 @@ Public Class frmDocWatcher
             Else
 
                 Update_DownloadUpdate()
-                Diagnostics.Process.Start("docwatcher_setup.exe")
+                Diagnostics.Process.Start(UpdateInstaller)
 
                 'Close DocWatcher
                 ntfyDocWatcher.Visible = False
@@ -600,7 +600,7 @@ Public Class frmDocWatcher
     End Sub
 
     Private Sub mnuImportData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuImportData.Click
-        ofdImport.ShowDialog()
+        If ofdImport.ShowDialog() <> DialogResult.OK Then Exit Sub
         If Not ofdImport.FileName Is Nothing And Not ofdImport.FileName = "" Then
             If ImportFile(ofdImport.FileName) Then
                 ReloadFileAssociations()
@@ -613,6 +613,7 @@ Public Class frmDocWatcher
                     obRule = obEnum.Current
                     lstAssociationsType.Items.Add(obRule.OriginalName)
                 End While
+                lstAssociationsType.SelectedIndex = 0
                 MsgBox("Data was imported successfully.", MsgBoxStyle.Information, "Import Success")
             End If
         End If

@@ -16,6 +16,9 @@ Module modDocWatcher
     Public OffIconDetail As New Bitmap(GetType(modDocWatcher), "OffIconDetail.png")
     Public DocWatcherBackG As New Bitmap(GetType(modDocWatcher), "DocWatcherBackG.png")
     Public DocWatcherPlus As New Bitmap(GetType(modDocWatcher), "DocWatcherPlus.png")
+    Public OnTrayIcon As Icon = Icon.FromHandle(OnIcon.GetHicon)
+    Public OffTrayIcon As Icon = Icon.FromHandle(OffIcon.GetHicon)
+    Public UpdateInstaller As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "docwatcher_setup.exe")
 
     Public WithEvents mnuOpen As New MenuItem("Open DocWatcher")
     Public WithEvents mnuActive As New MenuItem("Active")
@@ -49,10 +52,10 @@ Module modDocWatcher
         mnuActive.Checked = docWatcherActive
         If docWatcherActive Then
             ntfyDocWatcher.Text = "DocWatcher - Active"
-            ntfyDocWatcher.Icon = System.Drawing.Icon.FromHandle(OnIcon.GetHicon)
+            ntfyDocWatcher.Icon = OnTrayIcon
         Else
             ntfyDocWatcher.Text = "DocWatcher - Disabled"
-            ntfyDocWatcher.Icon = System.Drawing.Icon.FromHandle(OffIcon.GetHicon)
+            ntfyDocWatcher.Icon = OffTrayIcon
         End If
     End Sub
 
@@ -315,7 +318,7 @@ Module modDocWatcher
         request.Timeout = 5000
         Dim response As System.Net.WebResponse = request.GetResponse
         Dim input As System.IO.Stream = response.GetResponseStream
-        Dim output As New System.IO.FileStream("docwatcher_setup.exe", System.IO.FileMode.Create)
+        Dim output As New System.IO.FileStream(UpdateInstaller, System.IO.FileMode.Create)
         Dim buffer(8191) As Byte
         Dim count As Integer = input.Read(buffer, 0, buffer.Length)
         docWatcherForm.pbarDownload.Maximum = Math.Max(CInt(response.ContentLength), 1)

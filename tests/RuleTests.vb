@@ -46,6 +46,11 @@ Public Class RuleTests
                           Assert.Equal(destination, form.txtMoveTo.Text)
                           Assert.Equal(destination, GetSetting("DocWatcher", "FileAssociations\pdf", "My Documents"))
                           Assert.Equal("Desktop", GetSetting("DocWatcher", "FileAssociations\pdf", "Desktop"))
+                          form.lstDirectoriesToMonitor.SelectedIndex = 1
+                          Answer("Cancel")
+                          form.btnSelectDirectory.PerformClick()
+                          Assert.Equal("Desktop", GetSetting("DocWatcher", "FileAssociations\pdf", "Desktop"))
+                          form.lstDirectoriesToMonitor.SelectedIndex = 0
                           form.chkAllSameDirectory.Checked = True
                           Assert.Equal(destination, GetSetting("DocWatcher", "FileAssociations\pdf", "Desktop"))
                           form.lstDirectoriesToMonitor.Focus()
@@ -60,6 +65,10 @@ Public Class RuleTests
         RunDocWatcher(Sub()
                           docWatcherForm.fbdSelectNewDirectory.SelectedPath = folder
                           Answer("OK")
+                          docWatcherForm.btnAddDirectory.PerformClick()
+                          Assert.Equal(New Object() {"My Documents", "Desktop", folder}, docWatcherForm.lstDirectoriesToMonitor.Items.Cast(Of Object).ToArray)
+                          docWatcherForm.fbdSelectNewDirectory.SelectedPath = TempFolder()
+                          Answer("Cancel")
                           docWatcherForm.btnAddDirectory.PerformClick()
                           Assert.Equal(New Object() {"My Documents", "Desktop", folder}, docWatcherForm.lstDirectoriesToMonitor.Items.Cast(Of Object).ToArray)
                       End Sub)

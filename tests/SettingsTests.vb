@@ -32,9 +32,16 @@ Public Class SettingsTests
                           Answer("Open", "OK")
                           form.mnuImportData.PerformClick()
                           Assert.Equal("Import Success", LastDialog)
+                          form.lstDirectoriesToMonitor.Focus()
+                          form.lstDirectoriesToMonitor.SetItemChecked(0, True)
+                          Assert.Equal("My Documents", GetSetting("DocWatcher", "FileAssociations\<Other>", "My Documents"))
                           form.lstAssociationsType.SelectedItem = "pdf"
                           Assert.True(form.lstDirectoriesToMonitor.GetItemChecked(1))
                           Assert.Equal("/data/PDF", form.txtMoveTo.Text)
+                          DeleteSetting("DocWatcher", "FileAssociations\pdf", "Desktop")
+                          Answer("Cancel", "OK")
+                          form.mnuImportData.PerformClick()
+                          Assert.Equal("", GetSetting("DocWatcher", "FileAssociations\pdf", "Desktop"))
                       End Sub)
         RunDocWatcher(Sub() Assert.Contains("/data/Downloads", docWatcherForm.lstDirectoriesToMonitor.Items.Cast(Of String)))
     End Sub

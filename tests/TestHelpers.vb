@@ -6,6 +6,7 @@ Module TestHelpers
     Public Home As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
     Public Desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
     Public LastDialog As String
+    Private Answering As Timer
 
     'A clean start: no settings, and no files in My Documents or on the Desktop.
     Public Sub Reset()
@@ -45,10 +46,11 @@ Module TestHelpers
                                End Sub
         timer.Start()
         Main()
+        If Not Answering Is Nothing Then Answering.Stop()
         If Not failure Is Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
-    'Clicks these buttons, one in each of the next modal dialogs, and keeps the last dialog's title.
+    'Clicks these buttons, one in each of the next modal dialogs of this run, and keeps the last dialog's title.
     Public Sub Answer(ByVal ParamArray buttonTexts() As String)
         Dim answered As Integer = 0
         Dim previous As Form = Nothing
@@ -68,6 +70,7 @@ Module TestHelpers
                                    Next
                                End Sub
         timer.Start()
+        Answering = timer
     End Sub
 
     Private Function FindButton(ByVal parent As Control, ByVal text As String) As Button

@@ -37,7 +37,8 @@ Public Class UpdateTests
         Finally
             server.Kill()
         End Try
-        Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(served, "docwatcher_setup.exe")), IO.File.ReadAllBytes("docwatcher_setup.exe"))
+        Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(served, "docwatcher_setup.exe")), IO.File.ReadAllBytes(IO.Path.Combine(My.Application.Info.DirectoryPath, "docwatcher_setup.exe")))
+        Assert.False(IO.File.Exists("docwatcher_setup.exe"))
     End Sub
 
     <Fact> Public Sub TheSameVersionIsUpToDateAndNoServerIsReported()
