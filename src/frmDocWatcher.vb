@@ -92,7 +92,7 @@ Public Class frmDocWatcher
         lstAssociationsType.SelectedItem = newFileAs
     End Sub
 
-    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMinimize.Click
+    Private Sub btnMinimize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMinimize.Click
         Me.Close()
     End Sub
 
