@@ -1,4 +1,4 @@
-'Issue: Add Rule window.
+'The Add Rule window.
 Public Class AddRuleTests
 
     <Fact> Public Sub AddingARuleOfEachKindShowsItAndAnEmptyTextIsRefused()

@@ -1,4 +1,4 @@
-'Issue: rules: load, parse and rename them.
+'Rules: loading, parsing and renaming them.
 Public Class RuleTests
 
     <Fact> Public Sub CSTFAParsesEveryKeyTheWindowWrites()

@@ -1,4 +1,4 @@
-'Issues: Run at Startup, and Import Settings.
+'Run at Startup, and Import Settings.
 Public Class SettingsTests
 
     <Fact> Public Sub RunAtStartupIsWrittenKeptAfterRestartAndRemoved()

@@ -1,4 +1,4 @@
-'Issue: build file, the program's start.
+'The program's start, the window's status and the tray menu.
 Public Class StartTests
 
     <Fact> Public Sub StartShowsTrayWindowRulesAndStatus()

@@ -1,4 +1,4 @@
-'Issue: tidy the monitored folders.
+'Tidying the monitored folders.
 Public Class TidyTests
 
     Private Function MakeFile(ByVal folder As String, ByVal name As String) As String

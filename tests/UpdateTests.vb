@@ -1,4 +1,4 @@
-'Issue: check for updates at start; download and run an update.
+'Checking for updates at start; downloading and running an update.
 Public Class UpdateTests
 
     'Serves the folder over HTTP on this machine, as the update server does.
